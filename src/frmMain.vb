@@ -20,7 +20,7 @@ Dim dlg As New frmParam
 Dim Isrunning As Short
 Dim InstallMode As Boolean
 
-Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
+Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpClassName As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpWindowName As String) As Integer
 	
 	''' <summary>
 	''' Runs from the constructor before this form's window is shown. A window already carrying
