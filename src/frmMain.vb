@@ -199,8 +199,8 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
             Dim var As String
             var = MyData.Port
             calculPortNb(var)
-            ' The registry gets portnb - 1, while Edit_Click uses portnb itself as the ComboPort
-            ' index. Both depend on the same calculPortNb result.
+            ' The registry gets portnb - 1, and Edit_Click uses the same as the ComboPort index. Both
+            ' depend on the same calculPortNb result.
             MyDrvCnf.WriteWordRegistryBase("PortName", portnb - 1)
 
             ' ==============================================================================
@@ -420,13 +420,14 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         Dim var As String
         var = MyData.Port
         calculPortNb(var)
-        dlg.ComboPort.SelectedIndex = portnb
+        dlg.ComboPort.SelectedIndex = portnb - 1
 
         ' Base, Number, SelfAdapt and CtsDelay are stored 1-based, while list indices are 0-based.
         ' A value of 1 selects index 0.
         dlg.ListBase.TopIndex = MyData.Base - 1
+        dlg.ListBase.SelectedIndex = MyData.Base - 1
         dlg.ListNumber.TopIndex = MyData.Number - 1
-        dlg.ListNumber.SelectedIndex = dlg.ListNumber.TopIndex
+        dlg.ListNumber.SelectedIndex = MyData.Number - 1
 
         ' The modem box is left unchecked only when all three fields are empty. This is the same
         ' rule that sets ConnMode to 0 in ApplyCmd_Click.
@@ -499,7 +500,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
             dlg.Automode.CheckState = System.Windows.Forms.CheckState.Checked
 
             dlg.List1.TopIndex = MyData.SelfAdapt - 1
-            dlg.List1.SelectedIndex = dlg.List1.TopIndex
+            dlg.List1.SelectedIndex = MyData.SelfAdapt - 1
         End If
 
         If MyData.CtsDelay = 0 Then
@@ -509,7 +510,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
             dlg.usertscts.CheckState = System.Windows.Forms.CheckState.Checked
             dlg.Rtsctsdelay.Enabled = True
             dlg.Rtsctsdelay.TopIndex = MyData.CtsDelay - 1
-            dlg.Rtsctsdelay.SelectedIndex = dlg.Rtsctsdelay.TopIndex
+            dlg.Rtsctsdelay.SelectedIndex = MyData.CtsDelay - 1
         End If
 
         If MyData.LinkType = 0 Then
@@ -550,13 +551,13 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         ' Get Link TimeOut
         ' ===================================
         dlg.ListLink.TopIndex = TimeoutValues.IndexOf(MyData.LinkTimeout)
-        dlg.ListLink.SelectedIndex = dlg.ListLink.TopIndex
+        dlg.ListLink.SelectedIndex = TimeoutValues.IndexOf(MyData.LinkTimeout)
 
         ' ===================================
         ' Get RxTxDelay
         ' ===================================
         dlg.ListRxTx.TopIndex = MyData.RxTxDelay + 1
-        dlg.ListRxTx.SelectedIndex = dlg.ListRxTx.TopIndex
+        dlg.ListRxTx.SelectedIndex = MyData.RxTxDelay + 1
 
         ' ===================================
         ' Get AdaptiveVPC and AdaptiveNumPLC
@@ -565,10 +566,10 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
 
             Case Is = CStr(0)
                 dlg.CheckNumPlc.CheckState = System.Windows.Forms.CheckState.Unchecked
-                dlg.CheckVpc.CheckState = System.Windows.Forms.CheckState.Checked
+                dlg.CheckVpc.CheckState = System.Windows.Forms.CheckState.Unchecked
             Case Is = CStr(1)
                 dlg.CheckNumPlc.CheckState = System.Windows.Forms.CheckState.Checked
-                dlg.CheckVpc.CheckState = System.Windows.Forms.CheckState.Checked
+                dlg.CheckVpc.CheckState = System.Windows.Forms.CheckState.Unchecked
             Case Is = CStr(2)
                 dlg.CheckNumPlc.CheckState = System.Windows.Forms.CheckState.Unchecked
                 dlg.CheckVpc.CheckState = System.Windows.Forms.CheckState.Checked
