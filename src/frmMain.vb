@@ -190,6 +190,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
             ' Set the next Station to select
             ' ==============================================================================
             MyDrvCnf.WriteStringRegistryBase("StationID", MyData.StationID)
+            CibleStationOld = Me.txtCustomerID.Text
             Me.txtCustomerID.Text = MyData.StationID
             StationSelected = Me.txtCustomerID.Text
 

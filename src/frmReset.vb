@@ -174,11 +174,11 @@ Friend Class frmReset
             End If
             temp = 0
             frmMain.MyDrvCnf.ReadWordRegistryBase("ComConf", temp)
-            If temp = temp Or 8 Then TempoData.Parity = "Odd"
-            If temp = temp Or 16 Then TempoData.Parity = "Even"
-            If temp = temp Or 2 Then TempoData.DataBits = "7 bits"
-            If temp = temp Or 3 Then TempoData.DataBits = "8 bits"
-            If temp = temp Or 4 Then TempoData.StopBits = "1 bit"
+            If temp = (temp Or 8) Then TempoData.Parity = "Odd"
+            If temp = (temp Or 16) Then TempoData.Parity = "Even"
+            If temp = (temp Or 2) Then TempoData.DataBits = "7 bits"
+            If temp = (temp Or 3) Then TempoData.DataBits = "8 bits"
+            If temp = (temp Or 4) Then TempoData.StopBits = "2 bits"
             TempoData.Password = ""
             TempoData.PhoneNumber = ""
             TempoData.Hayes = ""
