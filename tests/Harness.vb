@@ -25,6 +25,7 @@ Module Harness
                     For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                         f.Dispose()
                     Next
+                    ' Sends the windows' end to the X server before the next test looks for them.
                     Application.DoEvents()
                 End Try
             End Sub)
