@@ -56,10 +56,12 @@ Module Harness
         Return Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\DRVCNFRG\duntlw")
     End Function
 
-    ''' <summary>Shows the default frmMain, as the program's start does.</summary>
+    ''' <summary>Shows the default frmMain, as the program's start does, and lets it paint.</summary>
     Function StartMain() As frmMain
         Dim main As frmMain = Global.CnfUTW3.My.MyProject.Forms.frmMain
         main.Show()
+        ' Sends the window to the X server, where another start looks for it.
+        Application.DoEvents()
         Return main
     End Function
 

@@ -56,8 +56,6 @@ Public Class ProgramTests
             Sub()
                 LayStart(Nothing, Nothing)
                 StartMain()
-                ' Sends the window to the X server before the second start looks for it.
-                Application.DoEvents()
                 Assert.True(EndsAlone(StartProgram(""), 20))
             End Sub)
     End Sub
