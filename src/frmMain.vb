@@ -790,6 +790,9 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
 
         ' Update DataGrid
         DataGrid.Rows.RemoveAt(CurrentIndex)
+        ' RowEnter may have stored the index the next row had before the removal: take the row
+        ' that is current now.
+        CurrentIndex = DataGrid.CurrentRow.Index
         ' Equal positions make UpdateGridEntry rewrite the existing rows in place, which fit the
         ' shrunk DataTable after RemoveAt.
         UpdateGridEntry(CurrentIndex, CurrentIndex)

@@ -55,6 +55,21 @@ Public Class MainWindowTests
                 Assert.Equal("StationID=(Default)", DriverValues("StationID"))
                 Assert.Equal({DefaultStation, Station2, Station3}, File.ReadAllLines(DataFile))
             End Sub)
+
+        ' A middle row: the next station's row becomes current, and Apply sends and saves it.
+        OnUiThread(
+            Sub()
+                LayStart({DefaultStation, Station2, Station3}, "PLC3")
+                Dim main As frmMain = StartMain()
+                main.First.PerformClick()
+                main.Next_Renamed.PerformClick()
+                main.Remove.PerformClick()
+                Assert.Equal(1, Grid(main).CurrentRow.Index)
+                Assert.Equal("PLC3", DataTable(CurrentIndex).StationID)
+                main.ApplyCmd.PerformClick()
+                Assert.Equal("StationID=PLC3", DriverValues("StationID"))
+                Assert.Equal({DefaultStation, Station3}.Select(AddressOf Quoted), File.ReadAllLines(DataFile))
+            End Sub)
     End Sub
 
     <Fact>
