@@ -71,11 +71,11 @@ Module ConfFile
         If bolWarning = True Then
             ' LangID 1 selects French text, and any other value falls back to English.
             If LangID = 1 Then
-                MessageBox.Show("Avertissement: Le fichier de données est corrompu. \n Vérifiez les données de configuration", _
+                MessageBox.Show("Avertissement: Le fichier de données est corrompu." & Chr(13) & Chr(10) & "Vérifiez les données de configuration", _
                                    "Vérifiez les données de configuration", _
                                 MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Else
-                MessageBox.Show("Warning: Data file is corrupted.\nCheck configuration data", _
+                MessageBox.Show("Warning: Data file is corrupted." & Chr(13) & Chr(10) & "Check configuration data", _
                                    "Check configuration data", _
                                 MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If

@@ -38,7 +38,7 @@ Public Class StartTests
                                                 box.Close()
                                             End Sub)
                 Dim main As frmMain = StartMain()
-                Assert.Equal("Check configuration data|Warning: Data file is corrupted.\nCheck configuration data", warning)
+                Assert.Equal("Check configuration data|Warning: Data file is corrupted." & Chr(13) & Chr(10) & "Check configuration data", warning)
                 Assert.Equal({DefaultStation, Station2}, GridRows(main))
             End Sub)
     End Sub
