@@ -246,6 +246,9 @@ flag:
             If InStr(strRow, ";") Then
                 ' Split the first element
                 Occurence = InStr(strRow, ";")
+                ' A quoted element ends at its closing quote, so a ";" inside the quotes stays in
+                ' the value.
+                If Left(strRow, 1) = """" And InStr(2, strRow, """;") > 0 Then Occurence = InStr(2, strRow, """;") + 1
                 ' InStr is 1-based: for "COM1;..." Occurence is 5 and the field is the first 4
                 ' characters.
                 strParamTxt = Left(strRow, Occurence - 1)

@@ -5,9 +5,12 @@ Public Class StartTests
     Sub StartShowsTheStationsAndTheTargetStation()
         OnUiThread(
             Sub()
-                LayStart({DefaultStation, """PLC2"";""COM3"";"""";"""";""Even"";""8 bits"";""1 bit"";"""";""19200 bps"";""5"";""3"";""1"";""0"";""0"";""-1"";""-1"";""0"""}, "PLC2")
+                LayStart({DefaultStation, """PLC2"";""COM3"";"""";"""";""Even"";""8 bits"";""1 bit"";"""";""19200 bps"";""5"";""3"";""1"";""0"";""0"";""-1"";""-1"";""0""",
+                           """PLC;3"";""COM1"";""p;w"";"""";""Odd"";""8 bits"";""1 bit"";"""";""9600 bps"";""1"";""3"";""1"";""0"";""0"";""-1"";""-1"";""0"""}, "PLC2")
                 Dim main As frmMain = StartMain()
-                Assert.Equal({DefaultStation, Station2}, GridRows(main))
+                Assert.Equal({DefaultStation, Station2, "PLC;3;COM1;p;w;;Odd;8 bits;1 bit;;9600 bps;1;3;1;0;0;-1;-1;0"}, GridRows(main))
+                ' A ";" inside a quoted field stays in the value.
+                Assert.Equal({"PLC;3", "p;w"}, {DataTable(2).StationID, DataTable(2).Password})
                 Assert.Equal(1, Grid(main).CurrentRow.Index)
                 Assert.Equal("PLC2", main.txtCustomerID.Text)
                 Assert.False(main.ApplyCmd.Enabled)
