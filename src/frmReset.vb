@@ -93,7 +93,6 @@ Friend Class frmReset
 					ProgressBar1.Value = 100
 				Else
 					If ProgressBar1.Value = 100 Then
-						Close()
                         If LangID = 1 Then
                             Lbl_Warning.Text = "Erreur: Impossible de redémarrer le driver"
                             Lbl_Warning.Visible = True
@@ -101,6 +100,9 @@ Friend Class frmReset
                             Lbl_Warning.Text = "Error: Reset driver failed"
                             Lbl_Warning.Visible = True
                         End If
+                        ResetNok = -1
+                        Timer1.Enabled = False
+                        Close()
 					End If
 				End If
 			End If

@@ -120,6 +120,25 @@ Public Class MainWindowTests
                 Assert.Equal("PLC2", main.txtCustomerID.Text)
                 Assert.Equal({DefaultStation, Station2, Station3}, File.ReadAllLines(DataFile))
             End Sub)
+
+        ' The driver takes the reset but doesn't come up before the bar is full.
+        OnUiThread(
+            Sub()
+                LayStart({DefaultStation, Station2, Station3}, "PLC2")
+                Dim main As frmMain = StartMain()
+                main.Next_Renamed.PerformClick()
+                ResetDialog().Timer1.Interval = 10
+                Environment.SetEnvironmentVariable("DRVCNFRG_DRIVER_STALLS", "1")
+                Try
+                    main.ApplyCmd.PerformClick()
+                Finally
+                    Environment.SetEnvironmentVariable("DRVCNFRG_DRIVER_STALLS", Nothing)
+                End Try
+                Assert.Equal("Error: Reset driver failed", ResetDialog().Lbl_Warning.Text)
+                Assert.False(ResetDialog().Timer1.Enabled)
+                Assert.Equal("PLC2", main.txtCustomerID.Text)
+                Assert.Equal({DefaultStation, Station2, Station3}, File.ReadAllLines(DataFile))
+            End Sub)
     End Sub
 
     <Fact>

@@ -3,7 +3,8 @@
 ' library that can't be had here. It keeps the driver's parameters under
 ' HKEY_CURRENT_USER\Software\DRVCNFRG\<name> and plays a driver that a reset stops
 ' and starts again. Set DRVCNFRG_DRIVER_DOWN to a non-empty value and the driver
-' doesn't start again.
+' doesn't start again; set DRVCNFRG_DRIVER_STALLS and it takes the reset but never
+' comes up.
 ' =============================================================================
 Public Class Drvregparam
     Dim RegKey As Microsoft.Win32.RegistryKey
@@ -55,7 +56,7 @@ Public Class Drvregparam
 
     Public Function ResetDriver(ByVal driver As String, ByVal service As String) As Integer
         If Environment.GetEnvironmentVariable("DRVCNFRG_DRIVER_DOWN") <> "" Then Return 1
-        Running = True
+        Running = Environment.GetEnvironmentVariable("DRVCNFRG_DRIVER_STALLS") = ""
         Return 0
     End Function
 
