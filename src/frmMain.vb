@@ -700,15 +700,14 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         End With
 
         ' Rows.Add returns the index of the new row. This equals the loop counter only while the
-        ' grid starts empty. StationID is the Like pattern here, so *, ?, # and [ in an ID act as
-        ' wildcards. SelectedRow stays 0 when nothing matches.
+        ' grid starts empty. SelectedRow stays 0 when nothing matches.
         For I = 0 To UBound(DataTable) - 1
 
             ' Add the row
             I = DataGrid.Rows.Add()
 
             ' Select current entry
-            If txtCustomerID.Text Like DataTable(I).StationID Then SelectedRow = I
+            If txtCustomerID.Text = DataTable(I).StationID Then SelectedRow = I
 
             DataGrid.Item("Station ID", I).Value = DataTable(I).StationID
             DataGrid.Item("Port", I).Value = DataTable(I).Port
@@ -879,8 +878,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
             CurrentStation = Strings.Left(CurrentStation, Len(CurrentStation) - 1)
         Loop
 
-        ' StationDelete is used as a Like pattern, not compared literally.
-        If CurrentStation Like StationDelete Then
+        If CurrentStation = StationDelete Then
             DeleteStationCible = 1
         Else
             DeleteStationCible = 0

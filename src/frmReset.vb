@@ -137,8 +137,7 @@ Friend Class frmReset
         If resultStation Like "" Then
             resultStation = "(Default)"
         End If
-        ' The registry name is the pattern here, so * ? # or [ in it act as wildcards.
-        If StationSelected Like resultStation Then ' Station name identical
+        If StationSelected = resultStation Then ' Station name identical
             TempoData.StationID = resultStation
             'it's a good station let's restore old values
             'read new port
@@ -220,6 +219,7 @@ Friend Class frmReset
         Else
             ' On a different station nothing is restored; only the registry name is kept.
             CibleStationOld = resultStation
+            frmMain.MyDrvCnf.CloseRegistryBase()
         End If
 
 	End Sub
