@@ -4,10 +4,10 @@ Module WrapLib
    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential, CharSet:=System.Runtime.InteropServices.CharSet.Ansi)> _
    Public Class OSVersionInfo
       Public OSVersionInfoSize As Integer
-      Public dwMajorVersion As Long
-      Public dwMinorVersion As Long
-      Public dwBuildNumber As Long
-      Public dwPlatformId As Long
+      Public dwMajorVersion As Integer
+      Public dwMinorVersion As Integer
+      Public dwBuildNumber As Integer
+      Public dwPlatformId As Integer
       <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValTStr, sizeconst:=128)> _
       Public versionString As String
    End Class
@@ -47,10 +47,10 @@ Module WrapLib
 
    Public Structure OSVersionInfo2
       Public OSVersionInfoSize As Integer
-      Public dwMajorVersion As Long
-      Public dwMinorVersion As Long
-      Public dwBuildNumber As Long
-      Public dwPlatformId As Long
+      Public dwMajorVersion As Integer
+      Public dwMinorVersion As Integer
+      Public dwBuildNumber As Integer
+      Public dwPlatformId As Integer
       <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValTStr, sizeconst:=128)> _
       Public versionString As String
    End Structure
