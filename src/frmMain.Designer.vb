@@ -6,7 +6,7 @@ Partial Class frmMain
 		'This call is required by the Windows Form Designer.
 		InitializeComponent()
 		'Add any initialization after the InitializeComponent() call
-        Form_Initialize_Renamed()
+        Form_Initialize()
     End Sub
     'Form overrides dispose to clean up the component list.
 	<System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
@@ -31,7 +31,7 @@ Partial Class frmMain
 	Public WithEvents Edit As System.Windows.Forms.Button
 	Public WithEvents Remove As System.Windows.Forms.Button
 	Public WithEvents DataEntry As System.Windows.Forms.Button
-	Public WithEvents Next_Renamed As System.Windows.Forms.Button
+	Public WithEvents [Next] As System.Windows.Forms.Button
 	Public WithEvents TabStripMain As System.Windows.Forms.TabControl
 	'NOTE: The following procedure is required by the Windows Form Designer
 	'It can be modified using the Windows Form Designer.
@@ -51,7 +51,7 @@ Partial Class frmMain
         Me.Edit = New System.Windows.Forms.Button()
         Me.Remove = New System.Windows.Forms.Button()
         Me.DataEntry = New System.Windows.Forms.Button()
-        Me.Next_Renamed = New System.Windows.Forms.Button()
+        Me.[Next] = New System.Windows.Forms.Button()
         Me.TabStripMain = New System.Windows.Forms.TabControl()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
         Me.DataGrid = New System.Windows.Forms.DataGridView()
@@ -216,19 +216,19 @@ Partial Class frmMain
         Me.DataEntry.Text = "Add Station..."
         Me.DataEntry.UseVisualStyleBackColor = False
         '
-        'Next_Renamed
+        'Next
         '
-        Me.Next_Renamed.BackColor = System.Drawing.SystemColors.Control
-        Me.Next_Renamed.Cursor = System.Windows.Forms.Cursors.Default
-        Me.Next_Renamed.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Next_Renamed.Image = CType(resources.GetObject("Next_Renamed.Image"), System.Drawing.Image)
-        Me.Next_Renamed.Location = New System.Drawing.Point(76, 198)
-        Me.Next_Renamed.Name = "Next_Renamed"
-        Me.Next_Renamed.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Next_Renamed.Size = New System.Drawing.Size(20, 20)
-        Me.Next_Renamed.TabIndex = 7
-        Me.Next_Renamed.TextAlign = System.Drawing.ContentAlignment.BottomCenter
-        Me.Next_Renamed.UseVisualStyleBackColor = False
+        Me.[Next].BackColor = System.Drawing.SystemColors.Control
+        Me.[Next].Cursor = System.Windows.Forms.Cursors.Default
+        Me.[Next].ForeColor = System.Drawing.SystemColors.ControlText
+        Me.[Next].Image = CType(resources.GetObject("Next.Image"), System.Drawing.Image)
+        Me.[Next].Location = New System.Drawing.Point(76, 198)
+        Me.[Next].Name = "Next"
+        Me.[Next].RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.[Next].Size = New System.Drawing.Size(20, 20)
+        Me.[Next].TabIndex = 7
+        Me.[Next].TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.[Next].UseVisualStyleBackColor = False
         '
         'TabStripMain
         '
@@ -246,7 +246,7 @@ Partial Class frmMain
         Me.TabPage1.Controls.Add(Me.DataGrid)
         Me.TabPage1.Controls.Add(Me.txtCustomerID)
         Me.TabPage1.Controls.Add(Me.Edit)
-        Me.TabPage1.Controls.Add(Me.Next_Renamed)
+        Me.TabPage1.Controls.Add(Me.[Next])
         Me.TabPage1.Controls.Add(Me.DataEntry)
         Me.TabPage1.Controls.Add(Me.Remove)
         Me.TabPage1.Controls.Add(Me.First)

@@ -27,7 +27,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
 	''' MyAppTitle therefore belongs to another instance. A Nothing class name matches any window
 	''' class.
 	''' </summary>
-	Private Sub Form_Initialize_Renamed()
+	Private Sub Form_Initialize()
 		Dim answer As Integer
 		Dim lpClassName As String
 		Dim MyTitle As String
@@ -609,7 +609,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         ApplyCmd.Enabled = CType(1, Boolean)
     End Sub
 
-    Private Sub Next_Renamed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Next_Renamed.Click
+    Private Sub Next_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles [Next].Click
         ' UBound(DataTable) - 1 is the last row shown, so Next stops there.
         If CurrentIndex <> UBound(DataTable) - 1 Then
             CurrentIndex = CurrentIndex + 1

@@ -6,7 +6,7 @@ Partial Class frmParam
 		'This call is required by the Windows Form Designer.
 		InitializeComponent()
 		'Add any initialization after the InitializeComponent() call
-		Form_Initialize_Renamed()
+		Form_Initialize()
 	End Sub
 	'Form overrides dispose to clean up the component list.
 	<System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)

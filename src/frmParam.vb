@@ -6,7 +6,7 @@ Friend Class frmParam
 	''' ShowDialog. Each value is a function of its index: ListRxTx starts at -1, the others at 1,
 	''' and ComboPort index 0 is COM1. ListLink is filled from TimeoutValues by InitializeControls.
 	''' </summary>
-	Private Sub Form_Initialize_Renamed()
+	Private Sub Form_Initialize()
 		Dim Index As Integer
 
 		For Index = 1 To 256

@@ -20,10 +20,10 @@ Public Class MainWindowTests
                 Dim position As Func(Of String) = Function() CurrentIndex & "," & Grid(main).CurrentRow.Index & "," & main.ApplyCmd.Enabled & "," & main.Remove.Enabled
                 main.Prev.PerformClick()
                 Assert.Equal("0,0,False,False", position())
-                main.Next_Renamed.PerformClick()
+                main.Next.PerformClick()
                 Assert.Equal("1,1,True,True", position())
                 main.Last.PerformClick()
-                main.Next_Renamed.PerformClick()
+                main.Next.PerformClick()
                 Assert.Equal("2,2,True,True", position())
                 main.Prev.PerformClick()
                 Assert.Equal("1,1,True,True", position())
@@ -62,7 +62,7 @@ Public Class MainWindowTests
                 LayStart({DefaultStation, Station2, Station3}, "PLC3")
                 Dim main As frmMain = StartMain()
                 main.First.PerformClick()
-                main.Next_Renamed.PerformClick()
+                main.Next.PerformClick()
                 main.Remove.PerformClick()
                 Assert.Equal(1, Grid(main).CurrentRow.Index)
                 Assert.Equal("PLC3", DataTable(CurrentIndex).StationID)
@@ -78,7 +78,7 @@ Public Class MainWindowTests
             Sub()
                 LayStart({DefaultStation, Station2, Station3}, Nothing)
                 Dim main As frmMain = StartMain()
-                main.Next_Renamed.PerformClick()
+                main.Next.PerformClick()
                 main.ApplyCmd.PerformClick()
                 Assert.Equal("StationID=PLC2;PortName=2;Speed=19200;AdrBase=5;AdrNb=4;AutoSpeed=2;LinkType=1;LinkTimeOut=150;RxTxTempo=10;NumPlc=1;Vpc=1;ComConf=19;ConnMode=1;ModemHayes=ATZ;ModemNumber=0123;ModemPass=pw;RtsCtsTempo=7",
                              DriverValues("StationID", "PortName", "Speed", "AdrBase", "AdrNb", "AutoSpeed", "LinkType", "LinkTimeOut", "RxTxTempo", "NumPlc", "Vpc", "ComConf", "ConnMode", "ModemHayes", "ModemNumber", "ModemPass", "RtsCtsTempo"))
@@ -88,7 +88,7 @@ Public Class MainWindowTests
                 Assert.Equal({DefaultStation, Station2, Station3}.Select(AddressOf Quoted), File.ReadAllLines(DataFile))
 
                 ' A second Apply, on another station.
-                main.Next_Renamed.PerformClick()
+                main.Next.PerformClick()
                 main.ApplyCmd.PerformClick()
                 Assert.Equal("StationID=PLC3;ComConf=14;ConnMode=0;NumPlc=0;Vpc=0", DriverValues("StationID", "ComConf", "ConnMode", "NumPlc", "Vpc"))
                 Assert.Equal("PLC3", main.txtCustomerID.Text)
@@ -108,7 +108,7 @@ Public Class MainWindowTests
             Sub()
                 LayStart({DefaultStation, Station2, Station3}, "PLC2")
                 Dim main As frmMain = StartMain()
-                main.Next_Renamed.PerformClick()
+                main.Next.PerformClick()
                 Environment.SetEnvironmentVariable("DRVCNFRG_DRIVER_DOWN", "1")
                 Try
                     main.ApplyCmd.PerformClick()
@@ -126,7 +126,7 @@ Public Class MainWindowTests
             Sub()
                 LayStart({DefaultStation, Station2, Station3}, "PLC2")
                 Dim main As frmMain = StartMain()
-                main.Next_Renamed.PerformClick()
+                main.Next.PerformClick()
                 ResetDialog().Timer1.Interval = 10
                 Environment.SetEnvironmentVariable("DRVCNFRG_DRIVER_STALLS", "1")
                 Try

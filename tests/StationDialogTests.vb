@@ -87,7 +87,7 @@ Public Class StationDialogTests
                 Assert.True(main.ApplyCmd.Enabled)
 
                 ' A Standard Unitelway station finds the controls enabled again; Cancel keeps it.
-                main.Next_Renamed.PerformClick()
+                main.Next.PerformClick()
                 WhenShown("frmParam", Sub(f)
                                           Dim dlg As frmParam = DirectCast(f, frmParam)
                                           seen = String.Join(",", dlg.CheckNumPlc.Checked, dlg.CheckVpc.Checked, dlg.Optunitelway.Checked, dlg.Frm_Other.Enabled, dlg.Frm_Delay.Enabled, dlg.Frm_Slave.Enabled,
