@@ -21,7 +21,7 @@ Partial Class frmMain
 	Private components As System.ComponentModel.IContainer
 	Public ToolTip1 As System.Windows.Forms.ToolTip
 	Public WithEvents LblTarget As System.Windows.Forms.TextBox
-	Public WithEvents txtCustomerID As System.Windows.Forms.TextBox
+	Public WithEvents txtTargetStation As System.Windows.Forms.TextBox
 	Public WithEvents ApplyCmd As System.Windows.Forms.Button
 	Public WithEvents CancelCmd As System.Windows.Forms.Button
 	Public WithEvents OKCmd As System.Windows.Forms.Button
@@ -41,7 +41,7 @@ Partial Class frmMain
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.LblTarget = New System.Windows.Forms.TextBox()
-        Me.txtCustomerID = New System.Windows.Forms.TextBox()
+        Me.txtTargetStation = New System.Windows.Forms.TextBox()
         Me.ApplyCmd = New System.Windows.Forms.Button()
         Me.CancelCmd = New System.Windows.Forms.Button()
         Me.OKCmd = New System.Windows.Forms.Button()
@@ -79,21 +79,21 @@ Partial Class frmMain
         Me.LblTarget.Text = "Target Station :"
         Me.LblTarget.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'txtCustomerID
+        'txtTargetStation
         '
-        Me.txtCustomerID.AcceptsReturn = True
-        Me.txtCustomerID.BackColor = System.Drawing.SystemColors.Window
-        Me.txtCustomerID.Cursor = System.Windows.Forms.Cursors.IBeam
-        Me.txtCustomerID.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.txtCustomerID.Location = New System.Drawing.Point(192, 8)
-        Me.txtCustomerID.MaxLength = 0
-        Me.txtCustomerID.Name = "txtCustomerID"
-        Me.txtCustomerID.ReadOnly = True
-        Me.txtCustomerID.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.txtCustomerID.Size = New System.Drawing.Size(97, 20)
-        Me.txtCustomerID.TabIndex = 3
-        Me.txtCustomerID.Text = "txtCustomerID"
-        Me.txtCustomerID.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.txtTargetStation.AcceptsReturn = True
+        Me.txtTargetStation.BackColor = System.Drawing.SystemColors.Window
+        Me.txtTargetStation.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.txtTargetStation.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.txtTargetStation.Location = New System.Drawing.Point(192, 8)
+        Me.txtTargetStation.MaxLength = 0
+        Me.txtTargetStation.Name = "txtTargetStation"
+        Me.txtTargetStation.ReadOnly = True
+        Me.txtTargetStation.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.txtTargetStation.Size = New System.Drawing.Size(97, 20)
+        Me.txtTargetStation.TabIndex = 3
+        Me.txtTargetStation.Text = "txtTargetStation"
+        Me.txtTargetStation.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'ApplyCmd
         '
@@ -244,7 +244,7 @@ Partial Class frmMain
         Me.TabPage1.BackColor = System.Drawing.SystemColors.ControlLightLight
         Me.TabPage1.Controls.Add(Me.LblTarget)
         Me.TabPage1.Controls.Add(Me.DataGrid)
-        Me.TabPage1.Controls.Add(Me.txtCustomerID)
+        Me.TabPage1.Controls.Add(Me.txtTargetStation)
         Me.TabPage1.Controls.Add(Me.Edit)
         Me.TabPage1.Controls.Add(Me.[Next])
         Me.TabPage1.Controls.Add(Me.DataEntry)

@@ -142,7 +142,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         Loop
 
         MyIndex = 0
-        Me.txtCustomerID.Text = ""
+        Me.txtTargetStation.Text = ""
 
         ' Only indices 0 to UBound - 1 are searched, the same range the grid shows. The body runs
         ' at least once, so DataTable(0) is always read. With no match the form falls back to
@@ -153,11 +153,11 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         Loop While MyData.StationID <> CurrentStation And MyIndex < UBound(DataTable)
 
         If MyData.StationID = CurrentStation Then
-            Me.txtCustomerID.Text = MyData.StationID
+            Me.txtTargetStation.Text = MyData.StationID
             ' MyIndex was advanced after the matching element was read, hence the - 1.
             CurrentIndex = MyIndex - 1
         Else
-            Me.txtCustomerID.Text = "(Default)"
+            Me.txtTargetStation.Text = "(Default)"
             CurrentIndex = 0
         End If
 
@@ -190,9 +190,9 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
             ' Set the next Station to select
             ' ==============================================================================
             MyDrvCnf.WriteStringRegistryBase("StationID", MyData.StationID)
-            CibleStationOld = Me.txtCustomerID.Text
-            Me.txtCustomerID.Text = MyData.StationID
-            StationSelected = Me.txtCustomerID.Text
+            CibleStationOld = Me.txtTargetStation.Text
+            Me.txtTargetStation.Text = MyData.StationID
+            StationSelected = Me.txtTargetStation.Text
 
             ' ==============================================================================
             ' Set the port number for STI
@@ -321,10 +321,10 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
                     ' Restore the list selection to previous one
                     ' ==============================================================================
                     UpdateGridEntry(CurrentIndex, CurrentIndex)
-                    Me.txtCustomerID.Text = CibleStationOld
+                    Me.txtTargetStation.Text = CibleStationOld
                     StationSelected = CibleStationOld
                 Else
-                    Me.txtCustomerID.Text = StationSelected
+                    Me.txtTargetStation.Text = StationSelected
                 End If
             End If
 
@@ -707,7 +707,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
             I = DataGrid.Rows.Add()
 
             ' Select current entry
-            If txtCustomerID.Text = DataTable(I).StationID Then SelectedRow = I
+            If txtTargetStation.Text = DataTable(I).StationID Then SelectedRow = I
 
             DataGrid.Item("Station ID", I).Value = DataTable(I).StationID
             DataGrid.Item("Port", I).Value = DataTable(I).Port

@@ -83,7 +83,7 @@ Public Class MainWindowTests
                 Assert.Equal("StationID=PLC2;PortName=2;Speed=19200;AdrBase=5;AdrNb=4;AutoSpeed=2;LinkType=1;LinkTimeOut=150;RxTxTempo=10;NumPlc=1;Vpc=1;ComConf=19;ConnMode=1;ModemHayes=ATZ;ModemNumber=0123;ModemPass=pw;RtsCtsTempo=7",
                              DriverValues("StationID", "PortName", "Speed", "AdrBase", "AdrNb", "AutoSpeed", "LinkType", "LinkTimeOut", "RxTxTempo", "NumPlc", "Vpc", "ComConf", "ConnMode", "ModemHayes", "ModemNumber", "ModemPass", "RtsCtsTempo"))
                 Assert.Equal("Driver's Reset is OK", ResetDialog().Lbl_Warning.Text)
-                Assert.Equal("PLC2", main.txtCustomerID.Text)
+                Assert.Equal("PLC2", main.txtTargetStation.Text)
                 Assert.False(main.ApplyCmd.Enabled)
                 Assert.Equal({DefaultStation, Station2, Station3}.Select(AddressOf Quoted), File.ReadAllLines(DataFile))
 
@@ -91,14 +91,14 @@ Public Class MainWindowTests
                 main.Next.PerformClick()
                 main.ApplyCmd.PerformClick()
                 Assert.Equal("StationID=PLC3;ComConf=14;ConnMode=0;NumPlc=0;Vpc=0", DriverValues("StationID", "ComConf", "ConnMode", "NumPlc", "Vpc"))
-                Assert.Equal("PLC3", main.txtCustomerID.Text)
+                Assert.Equal("PLC3", main.txtTargetStation.Text)
 
                 ' Started again, the program reads back the stations and the target station.
                 main.Dispose()
                 TimeoutValues.Clear()
                 main = StartMain()
                 Assert.Equal({DefaultStation, Station2, Station3}, GridRows(main))
-                Assert.Equal("PLC3", main.txtCustomerID.Text)
+                Assert.Equal("PLC3", main.txtTargetStation.Text)
             End Sub)
     End Sub
 
@@ -117,7 +117,7 @@ Public Class MainWindowTests
                 End Try
                 Assert.Equal("Error: Can't reset driver", ResetDialog().Lbl_Warning.Text)
                 Assert.Equal(Station3.Replace("9600 bps", "9600bps"), GridRows(main)(2))
-                Assert.Equal("PLC2", main.txtCustomerID.Text)
+                Assert.Equal("PLC2", main.txtTargetStation.Text)
                 Assert.Equal({DefaultStation, Station2, Station3}, File.ReadAllLines(DataFile))
             End Sub)
 
@@ -136,7 +136,7 @@ Public Class MainWindowTests
                 End Try
                 Assert.Equal("Error: Reset driver failed", ResetDialog().Lbl_Warning.Text)
                 Assert.False(ResetDialog().Timer1.Enabled)
-                Assert.Equal("PLC2", main.txtCustomerID.Text)
+                Assert.Equal("PLC2", main.txtTargetStation.Text)
                 Assert.Equal({DefaultStation, Station2, Station3}, File.ReadAllLines(DataFile))
             End Sub)
     End Sub

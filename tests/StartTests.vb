@@ -12,7 +12,7 @@ Public Class StartTests
                 ' A ";" inside a quoted field stays in the value.
                 Assert.Equal({"PLC;3", "p;w"}, {DataTable(2).StationID, DataTable(2).Password})
                 Assert.Equal(1, Grid(main).CurrentRow.Index)
-                Assert.Equal("PLC2", main.txtCustomerID.Text)
+                Assert.Equal("PLC2", main.txtTargetStation.Text)
                 Assert.False(main.ApplyCmd.Enabled)
                 Assert.True(main.Remove.Enabled)
             End Sub)
@@ -25,7 +25,7 @@ Public Class StartTests
                 LayStart(Nothing, "PLC2")
                 Dim main As frmMain = StartMain()
                 Assert.Equal({DefaultStation}, GridRows(main))
-                Assert.Equal("(Default)", main.txtCustomerID.Text)
+                Assert.Equal("(Default)", main.txtTargetStation.Text)
                 Assert.False(main.Remove.Enabled)
             End Sub)
     End Sub
