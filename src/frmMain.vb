@@ -60,7 +60,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         ' 5000 in steps of 100, which is 322 entries. Edit_Click uses a value's position here as
         ' the ListLink index, so the order must stay as built. For example, "150" is at position 1
         ' + 100 + 5 = 106.
-        TimeoutValues.Add(CStr(0 - 1))
+        TimeoutValues.Add("-1")
         For Index = 0 To 99
             TimeoutValues.Add(CStr(Index))
         Next
@@ -246,16 +246,16 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
                 ' NumPLC packs two flags: bit 0 goes to NumPlc and bit 1 to Vpc. So 0 gives 0/0, 1
                 ' gives 1/0, 2 gives 0/1 and 3 gives 1/1. Any other value writes neither key, and
                 ' the registry keeps what it had.
-                Case Is = CStr(0)
+                Case "0"
                     MyDrvCnf.WriteWordRegistryBase("NumPlc", MyData.NumPLC)
                     MyDrvCnf.WriteWordRegistryBase("Vpc", MyData.NumPLC)
-                Case Is = CStr(1)
+                Case "1"
                     MyDrvCnf.WriteWordRegistryBase("NumPlc", MyData.NumPLC)
                     MyDrvCnf.WriteWordRegistryBase("Vpc", 0)
-                Case Is = CStr(2)
+                Case "2"
                     MyDrvCnf.WriteWordRegistryBase("NumPlc", 0)
                     MyDrvCnf.WriteWordRegistryBase("Vpc", 1)
-                Case Is = CStr(3)
+                Case "3"
                     MyDrvCnf.WriteWordRegistryBase("NumPlc", 1)
                     MyDrvCnf.WriteWordRegistryBase("Vpc", 1)
             End Select
@@ -311,8 +311,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
             ' The registry base is closed before the reset dialog runs.
             MyDrvCnf.CloseRegistryBase()
 
-            ' Comparing the Boolean with 0 means this branch runs outside install mode.
-            If InstallMode = 0 Then
+            If Not InstallMode Then
                 frmReset.ShowDialog()
                 ' At this point the registry already holds the new station. Only the list
                 ' selection and displayed text go back to the previous station.
@@ -335,7 +334,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         ' ==============================================================================
         ' Set the cible station list
         ' ==============================================================================
-        If DeleteStationCible Like CStr(0) And ResetNok Like CStr(0) Then
+        If DeleteStationCible = 0 And ResetNok = 0 Then
             WriteConfFile()
         End If
 
@@ -565,16 +564,16 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         ' ===================================
         Select Case MyData.NumPLC
 
-            Case Is = CStr(0)
+            Case "0"
                 dlg.CheckNumPlc.CheckState = System.Windows.Forms.CheckState.Unchecked
                 dlg.CheckVpc.CheckState = System.Windows.Forms.CheckState.Unchecked
-            Case Is = CStr(1)
+            Case "1"
                 dlg.CheckNumPlc.CheckState = System.Windows.Forms.CheckState.Checked
                 dlg.CheckVpc.CheckState = System.Windows.Forms.CheckState.Unchecked
-            Case Is = CStr(2)
+            Case "2"
                 dlg.CheckNumPlc.CheckState = System.Windows.Forms.CheckState.Unchecked
                 dlg.CheckVpc.CheckState = System.Windows.Forms.CheckState.Checked
-            Case Is = CStr(3)
+            Case "3"
                 dlg.CheckNumPlc.CheckState = System.Windows.Forms.CheckState.Checked
                 dlg.CheckVpc.CheckState = System.Windows.Forms.CheckState.Checked
 
@@ -592,21 +591,20 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
     End Sub
 
     Private Sub First_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles First.Click
-        Call SelectGridRow(CurrentIndex, CShort(0))
+        Call SelectGridRow(CurrentIndex, 0)
 
         CheckDefaultEntry()
-        ' CType(1, Boolean) is True. Changing the row means the driver must be reconfigured on
-        ' Apply or OK.
-        ResetToDo = CType(1, Boolean)
-        ApplyCmd.Enabled = CType(1, Boolean)
+        ' Changing the row means the driver must be reconfigured on Apply or OK.
+        ResetToDo = True
+        ApplyCmd.Enabled = True
     End Sub
 
     Private Sub Last_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Last.Click
         Call SelectGridRow(CurrentIndex, UBound(DataTable) - 1)
 
         CheckDefaultEntry()
-        ResetToDo = CType(1, Boolean)
-        ApplyCmd.Enabled = CType(1, Boolean)
+        ResetToDo = True
+        ApplyCmd.Enabled = True
     End Sub
 
     Private Sub Next_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles [Next].Click
@@ -617,8 +615,8 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
             Call SelectGridRow(CurrentIndex - 1, CurrentIndex)
 
             CheckDefaultEntry()
-            ResetToDo = CType(1, Boolean)
-            ApplyCmd.Enabled = CType(1, Boolean)
+            ResetToDo = True
+            ApplyCmd.Enabled = True
         End If
     End Sub
 
@@ -629,8 +627,8 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
 
             Call SelectGridRow(CurrentIndex + 1, CurrentIndex)
             CheckDefaultEntry()
-            ResetToDo = CType(1, Boolean)
-            ApplyCmd.Enabled = CType(1, Boolean)
+            ResetToDo = True
+            ApplyCmd.Enabled = True
         End If
     End Sub
 
@@ -649,8 +647,8 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         If Not CheckDefaultEntry() Then
             Call RemoveCurrentEntry()
 
-            ResetToDo = CType(1, Boolean)
-            ApplyCmd.Enabled = CType(1, Boolean)
+            ResetToDo = True
+            ApplyCmd.Enabled = True
         End If
     End Sub
 
@@ -662,9 +660,9 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
 
 
         If DataTable(CurrentIndex).StationID = "(Default)" Then
-            Remove.Enabled = CType(0, Boolean)
+            Remove.Enabled = False
         Else
-            Remove.Enabled = CType(1, Boolean)
+            Remove.Enabled = True
         End If
 
         CheckDefaultEntry = Not Remove.Enabled

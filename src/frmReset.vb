@@ -130,11 +130,11 @@ Friend Class frmReset
         frmMain.MyDrvCnf.ReadStringRegistry("StationID", resultStation)
         ' Strips trailing spaces and null characters. An empty string ends the loop because Right
         ' returns "".
-        Do While (CStr(Strings.Right(resultStation, 1)) = " " Or CStr(Strings.Right(resultStation, 1)) = vbNullChar)
+        Do While (Strings.Right(resultStation, 1) = " " Or Strings.Right(resultStation, 1) = vbNullChar)
             resultStation = Strings.Left(resultStation, Len(resultStation) - 1)
         Loop
-        ' Like "" matches only the empty string, so an unnamed station becomes "(Default)".
-        If resultStation Like "" Then
+        ' An unnamed station becomes "(Default)".
+        If resultStation = "" Then
             resultStation = "(Default)"
         End If
         If StationSelected = resultStation Then ' Station name identical
@@ -194,19 +194,19 @@ Friend Class frmReset
                 TempoValue = ""
                 frmMain.MyDrvCnf.ReadStringRegistry("ModemHayes", TempoValue)
 
-                Do While (CStr(Strings.Right(TempoValue, 1)) = " " Or CStr(Strings.Right(TempoValue, 1)) = vbNullChar)
+                Do While (Strings.Right(TempoValue, 1) = " " Or Strings.Right(TempoValue, 1) = vbNullChar)
                     TempoValue = Strings.Left(TempoValue, Len(TempoValue) - 1)
                 Loop
                 TempoData.Hayes = TempoValue
                 TempoValue = ""
                 frmMain.MyDrvCnf.ReadStringRegistry("ModemNumber", TempoValue)
-                Do While (CStr(Strings.Right(TempoValue, 1)) = " " Or CStr(Strings.Right(TempoValue, 1)) = vbNullChar)
+                Do While (Strings.Right(TempoValue, 1) = " " Or Strings.Right(TempoValue, 1) = vbNullChar)
                     TempoValue = Strings.Left(TempoValue, Len(TempoValue) - 1)
                 Loop
                 TempoData.PhoneNumber = TempoValue
                 TempoValue = ""
                 frmMain.MyDrvCnf.ReadStringRegistry("ModemPass", TempoValue)
-                Do While (CStr(Strings.Right(TempoValue, 1)) = " " Or CStr(Strings.Right(TempoValue, 1)) = vbNullChar)
+                Do While (Strings.Right(TempoValue, 1) = " " Or Strings.Right(TempoValue, 1) = vbNullChar)
                     TempoValue = Strings.Left(TempoValue, Len(TempoValue) - 1)
                 Loop
                 TempoData.Password = TempoValue
