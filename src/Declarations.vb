@@ -48,54 +48,43 @@ Module Declarations
     ''' another, so at most one branch applies.
     ''' </summary>
     Public Sub calculSpeed(ByRef speedname As String)
-        Dim res As Boolean
-        res = speedname Like "300*"
-        If (res = True) Then
+        If speedname Like "300*" Then
             speedindex = 0
             speedval = 300
         End If
-        res = speedname Like "600*"
-        If (res = True) Then
+        If speedname Like "600*" Then
             speedindex = 1
             speedval = 600
         End If
-        res = speedname Like "1200*"
-        If (res = True) Then
+        If speedname Like "1200*" Then
             speedindex = 2
             speedval = 1200
         End If
-        res = speedname Like "2400*"
-        If (res = True) Then
+        If speedname Like "2400*" Then
             speedindex = 3
             speedval = 2400
         End If
-        res = speedname Like "4800*"
-        If (res = True) Then
+        If speedname Like "4800*" Then
             speedindex = 4
             speedval = 4800
         End If
-        res = speedname Like "9600*"
-        If (res = True) Then
+        If speedname Like "9600*" Then
             speedindex = 5
             speedval = 9600
         End If
-        res = speedname Like "19200*"
-        If (res = True) Then
+        If speedname Like "19200*" Then
             speedindex = 6
             speedval = 19200
         End If
-        res = speedname Like "38400*"
-        If (res = True) Then
+        If speedname Like "38400*" Then
             speedindex = 7
             speedval = 38400
         End If
-        res = speedname Like "57600*"
-        If (res = True) Then
+        If speedname Like "57600*" Then
             speedindex = 8
             speedval = 57600
         End If
-        res = speedname Like "115200*"
-        If (res = True) Then
+        If speedname Like "115200*" Then
             speedindex = 9
             speedval = 115200
         End If
@@ -106,14 +95,12 @@ Module Declarations
     ''' sets portnb to 3.
     ''' </summary>
     Public Sub calculPortNb(ByRef portname As String)
-        Dim res As Boolean
         Dim strcom As String
         Dim index As Short
         index = 1
         While index <= 256
             strcom = "COM" & index
-            res = portname Like strcom
-            If (res = True) Then
+            If portname Like strcom Then
                 portnb = index
                 Exit While
             End If

@@ -29,15 +29,11 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
 	''' </summary>
 	Private Sub Form_Initialize()
 		Dim answer As Integer
-		Dim lpClassName As String
-		Dim MyTitle As String
 		
 		' ===================================
 		' Verify if the configuration is already running
 		' ===================================
-		lpClassName = Nothing
-		MyTitle = MyAppTitle
-		answer = findWindow(lpClassName, MyTitle)
+		answer = findWindow(Nothing, MyAppTitle)
 		If answer = 0 Then
 			Isrunning = 0
 		Else
@@ -51,11 +47,9 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         Dim Index As Integer
         Dim MyIndex As Short
         Dim MyData As MyDataStruct
-        Dim RegStatus, CmdLine As Object
+        Dim CmdLine As Object
 
         ' TimeOut Data Default init
-        Dim aSize(300) As Short
-
         ' The list is "-1", then 0 to 99 in steps of 1, 100 to 1990 in steps of 10, and 2000 to
         ' 5000 in steps of 100, which is 322 entries. Edit_Click uses a value's position here as
         ' the ListLink index, so the order must stay as built. For example, "150" is at position 1
@@ -131,7 +125,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         Dim CurrentStation As String
         CurrentStation = ""
 
-        RegStatus = MyDrvCnf.OpenRegistryBase("duntlw", 1)
+        MyDrvCnf.OpenRegistryBase("duntlw", 1)
         MyDrvCnf.ReadStringRegistry("StationID", CurrentStation)
         MyDrvCnf.CloseRegistryBase()
 
@@ -176,7 +170,6 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
     Private Sub ApplyCmd_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ApplyCmd.Click
         Dim ConfMode As Short
         Dim MyData As MyDataStruct
-        Dim key1, key2, key3 As String
 
         ' ===================================
         ' Reset required, so close the driver
@@ -197,9 +190,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
             ' ==============================================================================
             ' Set the port number for STI
             ' ==============================================================================
-            Dim var As String
-            var = MyData.Port
-            calculPortNb(var)
+            calculPortNb(MyData.Port)
             ' The registry gets portnb - 1, and Edit_Click uses the same as the ComboPort index. Both
             ' depend on the same calculPortNb result.
             MyDrvCnf.WriteWordRegistryBase("PortName", portnb - 1)
@@ -207,8 +198,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
             ' ==============================================================================
             ' Set the speed
             ' ==============================================================================
-            var = MyData.Speed
-            calculSpeed(var)
+            calculSpeed(MyData.Speed)
             MyDrvCnf.WriteWordRegistryBase("Speed", speedval)
 
             ' ===================================
@@ -276,10 +266,6 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
             If MyData.StopBits Like "2*" Then ConfMode = ConfMode Or 4
 
             MyDrvCnf.WriteWordRegistryBase("ComConf", ConfMode)
-
-            key1 = MyData.Password
-            key3 = MyData.PhoneNumber
-            key2 = MyData.Hayes
 
             ' Any non-empty modem field switches ConnMode to 1.
             If MyData.Password = "" And MyData.PhoneNumber = "" And MyData.Hayes = "" Then
@@ -402,7 +388,6 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
 
     Private Sub Edit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Edit.Click
         Dim MyData As MyDataStruct
-        Dim OldResetToDo As Boolean
 
         IsEdit = True
 
@@ -417,9 +402,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         dlg.txtStation.Text = MyData.StationID
         dlg.txtStation.ReadOnly = True
 
-        Dim var As String
-        var = MyData.Port
-        calculPortNb(var)
+        calculPortNb(MyData.Port)
         dlg.ComboPort.SelectedIndex = portnb - 1
 
         ' Base, Number, SelfAdapt and CtsDelay are stored 1-based, while list indices are 0-based.
@@ -803,7 +786,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
     ''' least UBound(DataTable) rows, or the Item calls fail.
     ''' </summary>
     Public Sub UpdateGridEntry(ByRef OldPos As Short, ByRef NewPos As Short)
-        Dim I, Index As Short
+        Dim I As Short
 
         With DataGrid
 
@@ -812,8 +795,7 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
             .ClearSelection()
 
             If OldPos <> NewPos Then
-                I = DataGrid.Rows.Add()
-                Index = I
+                DataGrid.Rows.Add()
             End If
 
             ' Add IOs (existing ones) in grid
@@ -861,14 +843,12 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
     ''' the one currently stored in the registry, and ApplyCmd_Click then skips WriteConfFile.
     ''' </summary>
     Sub DeleteCibleStation(ByRef StationDelete As String)
-        Dim res As Object
-        Dim lindex(300) As Short
         Dim CurrentStation As String
 
 
         CurrentStation = ""
 
-        res = MyDrvCnf.OpenRegistryBase("duntlw", 1)
+        MyDrvCnf.OpenRegistryBase("duntlw", 1)
         MyDrvCnf.ReadStringRegistry("StationID", CurrentStation)
         MyDrvCnf.CloseRegistryBase()
 

@@ -50,8 +50,7 @@ Friend Class frmParam
 			Next
 		End If
 
-		var = InitData.Port
-		calculPortNb(var)
+		calculPortNb(InitData.Port)
 		ComboPort.SelectedIndex = portnb - 1
 		Speed.SelectedIndex = DefaultSpeed
 

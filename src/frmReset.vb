@@ -61,7 +61,6 @@ Friend Class frmReset
                 ProgressBar1.Value = ProgressBar1.Value + 5
 			Else
 				Statusdriver = 1
-				ProgressBar1.Value = ProgressBar1.Value
 			End If
 		Else
 			If ProgressBar1.Value = 100 Then
@@ -117,7 +116,6 @@ Friend Class frmReset
 		Dim TempoData As MyDataStruct
 		
         Dim TempoValue As String
-		Dim BufModem(300) As Short
 		
         Dim result, result1 As Integer
 
@@ -125,7 +123,7 @@ Friend Class frmReset
 
 		'if errors after an apply, we try to restore the old value
 		TempoData = DataTable(CurrentIndex)
-        Dim OpenStatus As Short = CShort(frmMain.MyDrvCnf.OpenRegistryBase("duntlw", 1))
+        frmMain.MyDrvCnf.OpenRegistryBase("duntlw", 1)
         Dim resultStation As String = ""
         frmMain.MyDrvCnf.ReadStringRegistry("StationID", resultStation)
         ' Strips trailing spaces and null characters. An empty string ends the loop because Right
