@@ -254,7 +254,7 @@ flag:
                 strParamTxt = Left(strRow, Occurence - 1)
             Else
                 ' Read last element
-                If i = 17 Then
+                If i = NB_FIELDS Then
                     ' The last field may have no trailing ";". Occurence is then 0, so the strip
                     ' below leaves the row unchanged.
                     strParamTxt = strRow
@@ -340,7 +340,7 @@ flag:
                 Occurence = InStr(strRow, ";")
                 strParamTxt = Left(strRow, Occurence - 1)
             Else
-                If i = 17 Then
+                If i = NB_FIELDS Then
                     strParamTxt = strRow
                 Else
                     Exit Sub

@@ -7,8 +7,8 @@ Module Declarations
     Public TimeoutValues As New System.Collections.ObjectModel.Collection(Of String)
     Public IsEdit As Boolean
     ''' <summary>
-    ''' Must equal the member count of MyDataStruct and the 17 cases and "i = 17" tests in ConfFile,
-    ''' which spell out the field order by hand.
+    ''' Must equal the member count of MyDataStruct and the 17 cases in ConfFile, which spell out
+    ''' the field order by hand.
     ''' </summary>
     Public Const NB_FIELDS As Short = 17
     Structure MyDataStruct
