@@ -37,7 +37,7 @@ Module WrapLib
                ' in the high word; &H1DB10106 gives major 6, minor 1, build 7601.
                osvi.dwMajorVersion = x And 15
                osvi.dwMinorVersion = (GetVersion() And 65280) >> 8
-               osvi.dwBuildNumber = (((GetVersion() And -65536))) >> 16
+               osvi.dwBuildNumber = (GetVersion() And -65536) >> 16
             End If
             ' False still signals the fallback, which never fills dwPlatformId or versionString.
             Return False
