@@ -78,11 +78,11 @@ Private Declare Function findWindow Lib "user32" Alias "FindWindowA" (<System.Ru
         ' ===================================
         ' Verify if the Langage is FRENCH
         ' ==============================================================================
-        Dim dwFlags As Integer
-        dwFlags = MyDrvCnf.GetUserLangage
+        Dim UserLangID As Integer
+        UserLangID = MyDrvCnf.GetUserLangage
         ' The low byte of a Windows language ID is the primary language. &HC is French, so every
         ' French locale matches.
-        If (dwFlags And 255) = &HC Then
+        If (UserLangID And 255) = &HC Then
             ' French Language
             LangID = 1
             Me.LblTarget.Text = "Station Cible:"

@@ -2,7 +2,7 @@ Friend Class frmReset
 	Inherits System.Windows.Forms.Form
 	Dim Statusdriver As Short
     Dim SendResetDriver As Short
-	Dim Num As Integer
+	Dim NbFailures As Integer
 	
 	Private Sub frmReset_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		If LangID = 1 Then Lbl_Info.Text = "Redémarrage du driver UNITELWAY..."
@@ -12,7 +12,7 @@ Friend Class frmReset
 		Statusdriver = 0
 		SendResetDriver = 0
         ResetNok = 0
-		Num = 0
+		NbFailures = 0
 		ProgressBar1.Value = 0
 	End Sub
 	
@@ -36,7 +36,7 @@ Friend Class frmReset
 			
 			If Drv_Status <> 0 Then
 				SendResetDriver = 1
-				Num = Num + 1
+				NbFailures = NbFailures + 1
 				RestoreValue()
                 ResetNok = -1
 				frmMain.ResetToDo = False
@@ -44,16 +44,16 @@ Friend Class frmReset
                     Lbl_Warning.Text = "Erreur: Impossible de redémarrer le driver"
                     ' Toggling on each failing tick makes the warning blink.
                     Lbl_Warning.Visible = Not Lbl_Warning.Visible
-                    ' Num counts failing ticks, so the dialog closes on the fifth, about five
+                    ' NbFailures counts failing ticks, so the dialog closes on the fifth, about five
                     ' seconds after the first failure. The bar then reaches at most 25.
-                    If Num > 4 Then
+                    If NbFailures > 4 Then
                         Timer1.Enabled = False
                         Close()
                     End If
                 Else
                     Lbl_Warning.Text = "Error: Can't reset driver"
                     Lbl_Warning.Visible = Not Lbl_Warning.Visible
-                    If Num > 4 Then
+                    If NbFailures > 4 Then
                         Timer1.Enabled = False
                         Close()
                     End If
